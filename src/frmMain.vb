@@ -113,6 +113,13 @@ End Sub
 
 #End Region
 
+#Region "Help"
+Private Sub mnuAuthor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAuthor.Click
+    ' The form's title carries the author line.
+    MessageBox.Show(Me.Text, mnuAuthor.Text)
+End Sub
+#End Region
+
 #Region "Other"
 Private Sub lstAnimations_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstAnimations.DoubleClick
     btnPlay_Click(Me, e)
