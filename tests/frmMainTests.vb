@@ -73,9 +73,14 @@ Public Class frmMainTests
         Return frm.Agent.Characters.Item("CharacterID")
     End Function
 
+    ' The stand-in's window for the character on the desktop.
+    Private Function Window() As Form
+        Return CType(Character(), AgentObjects.AgentCharacter).win
+    End Function
+
     ' The lines of the character's window: its sound effects, then what it was asked since its last Stop.
     Private Function Shown() As String()
-        Return CType(Character(), AgentObjects.AgentCharacter).win.Controls(0).Text.Split({Environment.NewLine}, StringSplitOptions.None)
+        Return Window().Controls(0).Text.Split({Environment.NewLine}, StringSplitOptions.None)
     End Function
 
     Private Function Controls() As Control()
@@ -96,7 +101,7 @@ Public Class frmMainTests
     Public Sub Open_lists_animations_sorted_and_shows_the_character()
         Open(WriteAcs("Wave", "Greet", "Acknowledge"))
         Assert.Equal({"Acknowledge", "Greet", "Wave"}, frm.lstAnimations.Items.Cast(Of String))
-        Assert.True(CType(Character(), AgentObjects.AgentCharacter).win.Visible)
+        Assert.True(Window().Visible)
         Assert.Equal(&H419, Character().LanguageID)
         Assert.All(Controls(), Sub(c) Assert.True(c.Enabled, c.Name))
     End Sub
@@ -172,7 +177,7 @@ Public Class frmMainTests
     <Fact>
     Public Sub Drag_puts_the_new_position_in_the_boxes()
         Open(WriteAcs("Wave"))
-        Dim win As Form = CType(Character(), AgentObjects.AgentCharacter).win
+        Dim win As Form = Window()
         win.Location = New Drawing.Point(100, 50)
         Raise(win.Controls(0), "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0))
         Raise(win.Controls(0), "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 50, 30, 0))
@@ -199,7 +204,7 @@ Public Class frmMainTests
     <Fact>
     Public Sub Second_open_replaces_the_first_character()
         Open(WriteAcs("Wave"))
-        Dim first As Form = CType(Character(), AgentObjects.AgentCharacter).win
+        Dim first As Form = Window()
         Open(WriteAcs("Read", "Blink"))
         Assert.Equal({"Blink", "Read"}, frm.lstAnimations.Items.Cast(Of String))
         Assert.False(first.Visible)
