@@ -41,6 +41,7 @@ Private Sub mnuOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) H
         Agent.Characters.Load("CharacterID", OpenFileDialog.FileName)
         chr = Agent.Characters.Item("CharacterID")
         chr.LanguageID = &H419 ' Russian language
+        chr.SoundEffectsOn = chkPlaySnd.Checked ' the check box may have been cleared for an earlier character
 
         ' Fill animations list
         lstAnimations.Items.Clear()
@@ -100,9 +101,12 @@ End Sub
 #Region "Position"
 Private Sub btnMove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMove.Click
     If (chkStopBeforeAnimation.Checked = True) Then chr.Stop()
-    ' Fix drops the fraction toward zero: 12.9 gives 12 and -3.7 gives -3. Non-numeric text, or a
-    ' value outside -32768..32767, raises an exception here.
-    chr.MoveTo(CType(Fix(txtPositionX.Text), Short), CType(Fix(txtPositionY.Text), Short))
+    ' Fix drops the fraction toward zero: 12.9 gives 12 and -3.7 gives -3. Empty or non-numeric text,
+    ' or a value outside -32768..32767, raises an exception that is swallowed, so nothing moves.
+    Try
+        chr.MoveTo(CType(Fix(txtPositionX.Text), Short), CType(Fix(txtPositionY.Text), Short))
+    Catch
+    End Try
 End Sub
 
 Private Sub Agent_DragComplete(ByVal sender As Object, ByVal e As AxAgentObjects._AgentEvents_DragCompleteEvent) Handles Agent.DragComplete

@@ -172,6 +172,10 @@ Public Class frmMainTests
         frm.btnMove.PerformClick()
         Assert.Equal(12S, Character().Left)
         Assert.Equal(-3S, Character().Top)
+        ' An empty box moves nothing, and the program goes on.
+        frm.txtPositionX.Text = ""
+        frm.btnMove.PerformClick()
+        Assert.Equal(12S, Character().Left)
     End Sub
 
     <Fact>
