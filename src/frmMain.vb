@@ -129,8 +129,8 @@ Private Sub lstAnimations_DoubleClick(ByVal sender As Object, ByVal e As System.
     btnPlay_Click(Me, e)
 End Sub
 Private Sub lstAnimations_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles lstAnimations.KeyPress
-    ' 13 is Enter.
-    If Asc(e.KeyChar) = 13 Then btnPlay_Click(Me, e)
+    ' Enter plays the selected animation.
+    If e.KeyChar = ControlChars.Cr Then btnPlay_Click(Me, e)
 End Sub
 #End Region
 

@@ -113,7 +113,7 @@ Public Class frmMainTests
         frm.lstAnimations.SelectedItem = "Wave"
         frm.btnPlay.PerformClick()
         Raise(frm.lstAnimations, "OnDoubleClick", EventArgs.Empty)
-        Raise(frm.lstAnimations, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Raise(frm.lstAnimations, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
         Assert.Equal({"Sound effects: on", "Play: Wave", "Play: Wave", "Play: Wave"}, Shown())
     End Sub
 
