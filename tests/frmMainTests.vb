@@ -1,4 +1,4 @@
-' One test a job of ../shared/JOBS.md, then the branches they rest on. Each drives frmMain as
+' One test for each thing the program does, then the branches they rest on. Each drives frmMain as
 ' Sub Main starts it, through its menus, buttons and boxes.
 Public Class frmMainTests
     Implements IDisposable
